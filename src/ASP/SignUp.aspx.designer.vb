@@ -5,6 +5,7 @@ Imports System.Web.UI.WebControls
 Namespace ASP
 Public Class pp_signup_aspx
     Inherits Global.PP_SignUp
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Private Shared __initialized As Boolean
 
