@@ -1,0 +1,11 @@
+-- The patients the tests use: two that share a mobile and a date of birth, one with an account already.
+INSERT INTO PATIENT (PT_NO, PTC_TITLE, PTC_PTNAME, PTC_SEX, PTD_DOB, PTC_MOBILE, PTC_EMAIL, PTC_CIVILCARDNO,
+        PTC_LOADD1, PTC_LOADD2, PTC_LOADD3, PTC_LOADD4, PTC_LOPIN) VALUES
+    ('DH000101', 'Mr.', 'JOHN SMITH', 'MALE', '1980-05-14', '971501234567', 'John.Smith@Example.com', '784-1980-1234567-1',
+        'Villa 12', 'Street 4', NULL, 'Dubai', '12345'),
+    ('DH000102', 'Mrs.', 'MARY SMITH', 'FEMALE', '1980-05-14', '971501234567', NULL, NULL,
+        'Villa 12', NULL, NULL, NULL, NULL),
+    ('DH000103', 'Ms.', 'ANNA LEE', 'FEMALE', '1992-11-02', '971509876543', 'anna@example.com', NULL,
+        NULL, NULL, NULL, NULL, NULL);
+INSERT INTO PORTAL_USER (PUC_USERNAME, PUC_PASSWORD, PUC_DISPLAYNAME, PUC_EMAIL, PUC_MOBILE, PT_NO, PUC_ACTIVATIONID)
+    VALUES ('annalee', 'secret', 'Anna L', 'anna@example.com', '971509876543', 'DH000103', 'a0');
