@@ -26,11 +26,9 @@ Namespace Cylaza.Sysatro.CAS.Core
         ' Sends an HTML mail through the SMTP server of web.config (system.net/mailSettings).
         Public Function SendMail(ByVal toAddress As String, ByVal subject As String, ByVal body As String, ByVal ccAddress As String, ByVal bccAddress As String) As Boolean
             Try
+                Dim smtp As System.Net.Configuration.SmtpSection = ConfigurationManager.GetSection("system.net/mailSettings/smtp")
                 Using mail As New MailMessage(), client As New SmtpClient()
-                    If mail.From Is Nothing Then
-                        Dim smtp As System.Net.Configuration.SmtpSection = ConfigurationManager.GetSection("system.net/mailSettings/smtp")
-                        mail.From = New MailAddress(smtp.From)
-                    End If
+                    mail.From = New MailAddress(smtp.From)
                     mail.To.Add(toAddress)
                     If ccAddress <> "" Then mail.CC.Add(ccAddress)
                     If bccAddress <> "" Then mail.Bcc.Add(bccAddress)
