@@ -295,9 +295,13 @@ Public Class PP_SignUp
                             If hidOTPgeneration.Value = "Y" Then
                                 Dim activationOTP As Integer = GenerateOtp()
                                 Session("OTPCode") = activationOTP
+                                Session("OTPPunCode") = result.PunCode
+                                Session("OTPEMail") = RegisterNewUserDto.EMail
+                                Session("OTPUserName") = result.DisplayName
+                                Session("OTPTries") = 0
                                 Dim Otplink As String = ""
                                 Otplink = _genFun.ReadFile(Server.MapPath(".") + "\html\ActivationOTP.html")
-                                Otplink = Otplink.Replace("[@UserName]", result.DisplayName)
+                                Otplink = Otplink.Replace("[@UserName]", HttpUtility.HtmlEncode(result.DisplayName))
                                 Otplink = Otplink.Replace("[@Hospital]", Hodto.HospitalName)
                                 Otplink = Otplink.Replace("[@otp]", activationOTP)
                                 If (_genFun.SendMail(RegisterNewUserDto.EMail, "Mobile Number Verification Code", Otplink, "", "")) Then
@@ -327,7 +331,7 @@ Public Class PP_SignUp
                                 Dim dt1 As DataTable = (New PortalUserBLL).GetSMSGRL(Session("HoCode"), "")
                                 Dim ReqUrl1 As String = ""
                                 If dt1.Rows.Count > 0 Then
-                                    ReqUrl1 = dt1.Rows(0).Item("paramvalue").ToString().Trim() + "?AuthId=" + AuthId + "&Mobileno=" + txtmobileNo.Value + "&Message=" + Server.UrlEncode(SMSMsg)
+                                    ReqUrl1 = dt1.Rows(0).Item("paramvalue").ToString().Trim() + "?AuthId=" + AuthId + "&Mobileno=" + Server.UrlEncode(txtmobileNo.Value) + "&Message=" + Server.UrlEncode(SMSMsg)
                                 End If
                                 Dim Response As String = ""
                                 If _genFun.SendRequest(ReqUrl1, "", "GET", Response, Nothing) Then
@@ -342,7 +346,7 @@ Public Class PP_SignUp
                             Else
                                 Dim footer As String = ""
                                 footer = _genFun.ReadFile(Server.MapPath(".") + "\html\ActivationMail.html")
-                                footer = footer.Replace("[@UserName]", result.DisplayName)
+                                footer = footer.Replace("[@UserName]", HttpUtility.HtmlEncode(result.DisplayName))
                                 footer = footer.Replace("[@Hospital]", Hodto.HospitalName)
                                 Hospital = HttpContext.Current.Request.Url.AbsoluteUri.ToLower().Replace("/signup.aspx", "/ActivateAccount.aspx")
                                 If HttpContext.Current.Request.Url.Query.Length > 0 Then
@@ -409,7 +413,7 @@ Public Class PP_SignUp
         Try
             Dim RegisterNewUserDto As New PortalUserDto
             Dim portalUsrBll As New PortalUserBLL
-            Dim VerifyMobileOTP As String = Session.Item("OTPCode").ToString().Trim()
+            Dim VerifyMobileOTP As String = (Session.Item("OTPCode") & "").Trim()
             Dim Result As Boolean
             If txtCode.Value.Trim() = "" Then
                 divmsg.InnerText = "Please enter OTP"
@@ -417,15 +421,18 @@ Public Class PP_SignUp
                 txtCode.Focus()
                 Return
             End If
-            If Session.Item("OTPCode").ToString().Trim() = txtCode.Value.Trim() Then
-                Dim punslnoval As Long = hidpunslno.Value.Trim()
+            If VerifyMobileOTP = txtCode.Value.Trim() Then
+                Dim punslnoval As Long = Session.Item("OTPPunCode")
                 Result = portalUsrBll.UpdateMobileVerfication(punslnoval)
                 If Result = True Then
+                    Session.Remove("OTPCode")
                     divmsg.InnerText = "Mobile Number Verified Successfully"
                     _genFun.RunScript(Me, "ShowOTPConfirmation();", False)
                     _genFun.RunScript(Me, "setTimeout('Redirect()', 5000);", True)
                 End If
             Else
+                Session("OTPTries") = CInt(Session("OTPTries")) + 1
+                If Session("OTPTries") >= 5 Then Session.Remove("OTPCode")
                 divmsg.InnerText = "Please enter valid OTP"
                 _genFun.RunScript(Me, "ShowOTPConfirmation();", False)
                 txtCode.Focus()
@@ -439,6 +446,11 @@ Public Class PP_SignUp
 
     Protected Sub BtnResend_ServerClick(sender As Object, e As EventArgs) Handles BtnResend.ServerClick
         Try
+            If IsNothing(Session("OTPPunCode")) Then
+                divmsg.InnerText = "OTP Sent failed"
+                _genFun.RunScript(Me, "ShowOTPConfirmation();", False)
+                Return
+            End If
             Dim hcri As Criteria
             Dim hdto As HospitalDto
             Dim HospitalBll As HospitalBLL
@@ -449,14 +461,15 @@ Public Class PP_SignUp
             hdto = HospitalBll.Retrieve(hcri).ElementAtOrDefault(0)
             Dim activationOTP As Integer = GenerateOtp()
             Session("OTPCode") = activationOTP
+            Session("OTPTries") = 0
             Dim activationkey As String = activationOTP.ToString()
             Dim footer As String = ""
             footer = _genFun.ReadFile(Server.MapPath(".") + "\html\ActivationOTP.html")
-            footer = footer.Replace("[@UserName]", txtUserName.Value)
+            footer = footer.Replace("[@UserName]", HttpUtility.HtmlEncode(Session("OTPUserName")))
             footer = footer.Replace("[@Hospital]", hdto.HospitalName)
             footer = footer.Replace("[@otp]", activationOTP)
-            If (_genFun.SendMail(txtEmail.Value, "Mobile Number Verification Code", footer, "", "")) Then
-                _portalUsrBll.MarkAsSendActivation(hidpunslno.Value)
+            If (_genFun.SendMail(Session("OTPEMail"), "Mobile Number Verification Code", footer, "", "")) Then
+                _portalUsrBll.MarkAsSendActivation(Session("OTPPunCode"))
             End If
             Dim AuthId As String = "YOUR_SMS_AUTH_ID"
             Dim msg As String = "Thank you for registering with " & hdto.HospitalName & ". In order to activate your Portal User Account Please verify your mobile number. " & activationOTP & " is your verification code to verify your mobile number on patient portal"
@@ -482,7 +495,7 @@ Public Class PP_SignUp
             Dim dt1 As DataTable = (New PortalUserBLL).GetSMSGRL(Session("HoCode"), "")
             Dim ReqUrl1 As String = ""
             If dt1.Rows.Count > 0 Then
-                ReqUrl1 = dt1.Rows(0).Item("paramvalue").ToString().Trim() + "?AuthId=" + AuthId + "&Mobileno=" + txtmobileNo.Value + "&Message=" + Server.UrlEncode(msg)
+                ReqUrl1 = dt1.Rows(0).Item("paramvalue").ToString().Trim() + "?AuthId=" + AuthId + "&Mobileno=" + Server.UrlEncode(txtmobileNo.Value) + "&Message=" + Server.UrlEncode(msg)
             End If
             Dim Response As String = ""
             If _genFun.SendRequest(ReqUrl1, "", "GET", Response, Nothing) Then

@@ -92,6 +92,12 @@ Public Class SignUpTests
         Assert.True(browser.Runs("ShowSuccessmsg();"))
         Assert.Equal("Y||784-1990-1234567-1", Site.Sql("SELECT PUC_NEWPATIENT || '|' || PT_NO || '|' || PUC_CIVILCARDNO FROM PORTAL_USER WHERE PUC_USERNAME = 'newbie'"))
         Assert.Contains(Site.LastOtp("971504000099"), Site.LastMail("newbie@example.com"))
+        ' a mobile written with a plus reaches the gateway as it is, on registration and on resend
+        browser = New Site().Open().Post("btnRegister", "hidpttype", "N", "txtUserName", "newbie2", "txtPassword", "pw", "txtConPassword", "pw",
+                     "txtEmail", "newbie2@example.com", "txtmobileNo", "+971504000098", "chkAgree", "30")
+        Assert.Contains(Site.LastOtp("+971504000098"), Site.LastMail("newbie2@example.com"))
+        Assert.Equal("OTP Sent Successfully", browser.Post("BtnResend").Text("divmsg"))
+        Assert.Contains(Site.LastOtp("+971504000098"), Site.LastMail("newbie2@example.com"))
         Site.Settings("Y", "N")
         Assert.True(New Site().Open().Runs("var NewUserAuth = 'N'"))
     End Sub
@@ -105,6 +111,11 @@ Public Class SignUpTests
         Assert.Contains(newOtp, Site.LastMail("omar@example.com"))
         Assert.Equal("Please enter valid OTP", browser.Post("btSave", "txtCode", oldOtp).Text("divmsg"))
         Assert.Equal("Mobile Number Verified Successfully", browser.Post("btSave", "txtCode", newOtp).Text("divmsg"))
+        ' the OTP goes to the registered address only, and only after a registration
+        browser.Post("BtnResend", "txtEmail", "someone@example.com")
+        Assert.Contains(Site.LastOtp("971504000004"), Site.LastMail("omar@example.com"))
+        Assert.Equal("OTP Sent failed", New Site().Open().Post("BtnResend", "txtEmail", "someone@example.com", "txtmobileNo", "971504000077").Text("divmsg"))
+        Assert.DoesNotContain("To: someone@example.com", File.ReadAllText(Environment.GetEnvironmentVariable("MAIL_LOG")))
     End Sub
 
     <Fact>
@@ -113,6 +124,17 @@ Public Class SignUpTests
         Assert.Equal("Please enter OTP", browser.Post("btSave", "txtCode", "").Text("divmsg"))
         Assert.Equal("Please enter valid OTP", browser.Post("btSave", "txtCode", "12345").Text("divmsg"))
         Assert.Equal("N", Site.Sql("SELECT PUC_MOBILEVERIFIED FROM PORTAL_USER WHERE PT_NO = 'DH000106'"))
+        ' five wrong codes void the OTP; a resent one verifies this account whatever account number is posted, once
+        For i = 1 To 4
+            browser.Post("btSave", "txtCode", "000000")
+        Next
+        Assert.Equal("Please enter valid OTP", browser.Post("btSave", "txtCode", Site.LastOtp("971504000006")).Text("divmsg"))
+        browser.Post("BtnResend")
+        Dim annaAccount = Site.Sql("SELECT PUN_SLNO FROM PORTAL_USER WHERE PT_NO = $1", Anna)
+        Assert.Equal("Mobile Number Verified Successfully", browser.Post("btSave", "txtCode", Site.LastOtp("971504000006"), "hidpunslno", annaAccount).Text("divmsg"))
+        Assert.Equal("Y", Site.Sql("SELECT PUC_MOBILEVERIFIED FROM PORTAL_USER WHERE PT_NO = 'DH000106'"))
+        Assert.Equal("N", Site.Sql("SELECT PUC_MOBILEVERIFIED FROM PORTAL_USER WHERE PT_NO = $1", Anna))
+        Assert.Equal("Please enter valid OTP", browser.Post("btSave", "txtCode", Site.LastOtp("971504000006")).Text("divmsg"))
     End Sub
 
     <Fact>
