@@ -380,6 +380,8 @@ Public Class PP_SignUp
             End If
 
         Catch ex As Exception
+            divMessageRegister.InnerText = "Unable to Register New User."
+            _genFun.RunScript(Me, "ShowConfirmation();", False)
             _genFun.AddToLogFile("Method : " + System.Reflection.MethodBase.GetCurrentMethod().Name + " , " + "Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
 
