@@ -113,7 +113,6 @@ Public Class PP_SignUp
         Dim dob As DateTime
 
         Try
-            dt = New DataTable
             Dim Ptname As String = ""
             If ValidatePage() Then
                 _genFun.ConvertToDate(txtDob.Value, dob, "dd/MM/yyyy")
@@ -226,8 +225,6 @@ Public Class PP_SignUp
         Try
             Dim RegisterNewUserDto As New PortalUserDto
             Dim portalUsrBll As New PortalUserBLL
-            Dim dt As New DataTable
-            Dim AllowUser As String = ""
             If txtUserName.Value.Trim() = "" Then
                 divMessageRegister.InnerText = "Enter User Name"
                 _genFun.RunScript(Me, "ShowConfirmation();", False)
@@ -287,7 +284,7 @@ Public Class PP_SignUp
                     If TypeOf (result) Is PortalUserDto Then
                         If result.PunCode > 0 Then
                             hidpunslno.Value = result.PunCode
-                            Dim Hodto As New HospitalDto
+                            Dim Hodto As HospitalDto
                             Dim HoBll As New HospitalBLL
                             Dim HoCri As New Criteria
                             Dim Hospital As String = ""
@@ -309,7 +306,7 @@ Public Class PP_SignUp
                                 End If
                                 Dim SMSMsg As String = ""
                                 Dim AuthId As String = "YOUR_SMS_AUTH_ID"
-                                Dim retparam As New DataTable
+                                Dim retparam As DataTable
                                 retparam = New PortalUserBLL().GetServiceParamMessage("PORTALOTP", "PP")
                                 If retparam.Rows.Count > 0 Then
                                     If retparam.Rows(0).Item("SMSTemplate").ToString() <> "" Then
@@ -413,7 +410,6 @@ Public Class PP_SignUp
 
     Protected Sub btSave_ServerClick(sender As Object, e As EventArgs) Handles btSave.ServerClick
         Try
-            Dim RegisterNewUserDto As New PortalUserDto
             Dim portalUsrBll As New PortalUserBLL
             Dim VerifyMobileOTP As String = (Session.Item("OTPCode") & "").Trim()
             Dim Result As Boolean
@@ -456,15 +452,12 @@ Public Class PP_SignUp
             Dim hcri As Criteria
             Dim hdto As HospitalDto
             Dim HospitalBll As HospitalBLL
-            hdto = New HospitalDto()
             HospitalBll = New HospitalBLL()
             hcri = New Criteria()
-            Dim Hospital As String = ""
             hdto = HospitalBll.Retrieve(hcri).ElementAtOrDefault(0)
             Dim activationOTP As Integer = GenerateOtp()
             Session("OTPCode") = activationOTP
             Session("OTPTries") = 0
-            Dim activationkey As String = activationOTP.ToString()
             Dim footer As String = ""
             footer = _genFun.ReadFile(Server.MapPath(".") + "\html\ActivationOTP.html")
             footer = footer.Replace("[@UserName]", HttpUtility.HtmlEncode(Session("OTPUserName")))
@@ -475,7 +468,7 @@ Public Class PP_SignUp
             End If
             Dim AuthId As String = "YOUR_SMS_AUTH_ID"
             Dim msg As String = "Thank you for registering with " & hdto.HospitalName & ". In order to activate your Portal User Account Please verify your mobile number. " & activationOTP & " is your verification code to verify your mobile number on patient portal"
-            Dim dt As New DataTable
+            Dim dt As DataTable
             dt = New PortalUserBLL().GetServiceParamMessage("PORTALOTP", "PP")
             If dt.Rows.Count > 0 Then
                 If dt.Rows(0).Item("SMSTemplate").ToString() <> "" Then
