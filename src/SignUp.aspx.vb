@@ -113,29 +113,29 @@ Public Class PP_SignUp
         Dim dob As DateTime
 
         Try
-            Dim Ptname As String = ""
+            Dim ptAddress As String = ""
             If ValidatePage() Then
                 _genFun.ConvertToDate(txtDob.Value, dob, "dd/MM/yyyy")
                 dt = _portalUsrBll.ValidatePatient(txtPatientId.Value, txtMobile.Value, dob)
                 If dt.Rows.Count > 0 Then
                     tdPatientName.InnerText = StrConv((dt.Rows(0).Item("PTC_TITLE").ToString().Replace(".", "") & ". " & dt.Rows(0).Item("PTC_PTNAME")), VbStrConv.ProperCase)
-                    Ptname = ""
+                    ptAddress = ""
                     If Not IsDBNull(dt.Rows(0).Item("PTC_LOADD1")) Then
-                        Ptname = dt.Rows(0).Item("PTC_LOADD1") & ", "
+                        ptAddress = dt.Rows(0).Item("PTC_LOADD1") & ", "
                     End If
                     If Not IsDBNull(dt.Rows(0).Item("PTC_LOADD2")) Then
-                        Ptname = Ptname & dt.Rows(0).Item("PTC_LOADD2") & ", "
+                        ptAddress = ptAddress & dt.Rows(0).Item("PTC_LOADD2") & ", "
                     End If
                     If Not IsDBNull(dt.Rows(0).Item("PTC_LOADD3")) Then
-                        Ptname = Ptname & dt.Rows(0).Item("PTC_LOADD3") & ", "
+                        ptAddress = ptAddress & dt.Rows(0).Item("PTC_LOADD3") & ", "
                     End If
                     If Not IsDBNull(dt.Rows(0).Item("PTC_LOADD4")) Then
-                        Ptname = Ptname & dt.Rows(0).Item("PTC_LOADD4") & ", "
+                        ptAddress = ptAddress & dt.Rows(0).Item("PTC_LOADD4") & ", "
                     End If
                     If Not IsDBNull(dt.Rows(0).Item("PTC_LOPIN")) Then
-                        Ptname = Ptname & dt.Rows(0).Item("PTC_LOPIN") & ", "
+                        ptAddress = ptAddress & dt.Rows(0).Item("PTC_LOPIN") & ", "
                     End If
-                    tdaddress.InnerText = Ptname
+                    tdaddress.InnerText = ptAddress
                     tdMobile.InnerText = dt.Rows(0).Item("PTC_MOBILE") & ""
                     txtmobileNo.Value = dt.Rows(0).Item("PTC_MOBILE") & ""
                     If Not IsDBNull(dt.Rows(0).Item("PTC_CIVILCARDNO")) Then
@@ -287,7 +287,7 @@ Public Class PP_SignUp
                             Dim Hodto As HospitalDto
                             Dim HoBll As New HospitalBLL
                             Dim HoCri As New Criteria
-                            Dim Hospital As String = ""
+                            Dim activationLink As String = ""
                             Hodto = HoBll.Retrieve(HoCri).ElementAtOrDefault(0)
                             If hidOTPgeneration.Value = "Y" Then
                                 Dim activationOTP As Integer = GenerateOtp()
@@ -296,12 +296,12 @@ Public Class PP_SignUp
                                 Session("OTPEMail") = RegisterNewUserDto.EMail
                                 Session("OTPUserName") = result.DisplayName
                                 Session("OTPTries") = 0
-                                Dim Otplink As String = ""
-                                Otplink = _genFun.ReadFile(Server.MapPath(".") + "\html\ActivationOTP.html")
-                                Otplink = Otplink.Replace("[@UserName]", HttpUtility.HtmlEncode(result.DisplayName))
-                                Otplink = Otplink.Replace("[@Hospital]", Hodto.HospitalName)
-                                Otplink = Otplink.Replace("[@otp]", activationOTP)
-                                If (_genFun.SendMail(RegisterNewUserDto.EMail, "Mobile Number Verification Code", Otplink, "", "")) Then
+                                Dim mailBody As String = ""
+                                mailBody = _genFun.ReadFile(Server.MapPath(".") + "\html\ActivationOTP.html")
+                                mailBody = mailBody.Replace("[@UserName]", HttpUtility.HtmlEncode(result.DisplayName))
+                                mailBody = mailBody.Replace("[@Hospital]", Hodto.HospitalName)
+                                mailBody = mailBody.Replace("[@otp]", activationOTP)
+                                If (_genFun.SendMail(RegisterNewUserDto.EMail, "Mobile Number Verification Code", mailBody, "", "")) Then
                                     portalUsrBll.MarkAsSendActivation(result.PunCode)
                                 End If
                                 Dim SMSMsg As String = ""
@@ -330,8 +330,8 @@ Public Class PP_SignUp
                                 If dt1.Rows.Count > 0 Then
                                     ReqUrl1 = dt1.Rows(0).Item("paramvalue").ToString().Trim() + "?AuthId=" + AuthId + "&Mobileno=" + Server.UrlEncode(txtmobileNo.Value) + "&Message=" + Server.UrlEncode(SMSMsg)
                                 End If
-                                Dim Response As String = ""
-                                If _genFun.SendRequest(ReqUrl1, "", "GET", Response, Nothing) Then
+                                Dim gatewayResponse As String = ""
+                                If _genFun.SendRequest(ReqUrl1, "", "GET", gatewayResponse, Nothing) Then
 
                                     divMessageRegister.InnerHtml = "Registration Completed Successfully <br /><span class='cssMessage'> Thank you for registering with us. Your account has been created. You will get an activation code on your registered email address and your mobile number.</span>"
                                     _genFun.RunScript(Me, "ShowSuccessmsg();", False)
@@ -341,17 +341,17 @@ Public Class PP_SignUp
                                     _genFun.RunScript(Me, "ShowConfirmation();", False)
                                 End If
                             Else
-                                Dim footer As String = ""
-                                footer = _genFun.ReadFile(Server.MapPath(".") + "\html\ActivationMail.html")
-                                footer = footer.Replace("[@UserName]", HttpUtility.HtmlEncode(result.DisplayName))
-                                footer = footer.Replace("[@Hospital]", Hodto.HospitalName)
-                                Hospital = HttpContext.Current.Request.Url.AbsoluteUri.ToLower().Replace("/signup.aspx", "/ActivateAccount.aspx")
+                                Dim mailBody As String = ""
+                                mailBody = _genFun.ReadFile(Server.MapPath(".") + "\html\ActivationMail.html")
+                                mailBody = mailBody.Replace("[@UserName]", HttpUtility.HtmlEncode(result.DisplayName))
+                                mailBody = mailBody.Replace("[@Hospital]", Hodto.HospitalName)
+                                activationLink = HttpContext.Current.Request.Url.AbsoluteUri.ToLower().Replace("/signup.aspx", "/ActivateAccount.aspx")
                                 If HttpContext.Current.Request.Url.Query.Length > 0 Then
-                                    Hospital = Hospital.Replace(HttpContext.Current.Request.Url.Query.ToLower(), "")
+                                    activationLink = activationLink.Replace(HttpContext.Current.Request.Url.Query.ToLower(), "")
                                 End If
-                                Hospital = Hospital & "?ActivationId=" & result.ActivationId
-                                footer = footer.Replace("[@ActivationLink]", Hospital)
-                                If (_genFun.SendMail(RegisterNewUserDto.EMail, "Activation Link", footer, "", "")) Then
+                                activationLink = activationLink & "?ActivationId=" & result.ActivationId
+                                mailBody = mailBody.Replace("[@ActivationLink]", activationLink)
+                                If (_genFun.SendMail(RegisterNewUserDto.EMail, "Activation Link", mailBody, "", "")) Then
                                     portalUsrBll.MarkAsSendActivation(result.PunCode)
                                 End If
                                 divMessageRegister.InnerHtml = "Registration Completed Successfully <br /><span class='cssMessage'> Thank you for registering with us. Your account has been created. You will get an activation link on your registered email address. Follow the link to activate your account.</span>"
@@ -458,12 +458,12 @@ Public Class PP_SignUp
             Dim activationOTP As Integer = GenerateOtp()
             Session("OTPCode") = activationOTP
             Session("OTPTries") = 0
-            Dim footer As String = ""
-            footer = _genFun.ReadFile(Server.MapPath(".") + "\html\ActivationOTP.html")
-            footer = footer.Replace("[@UserName]", HttpUtility.HtmlEncode(Session("OTPUserName")))
-            footer = footer.Replace("[@Hospital]", hdto.HospitalName)
-            footer = footer.Replace("[@otp]", activationOTP)
-            If (_genFun.SendMail(Session("OTPEMail"), "Mobile Number Verification Code", footer, "", "")) Then
+            Dim mailBody As String = ""
+            mailBody = _genFun.ReadFile(Server.MapPath(".") + "\html\ActivationOTP.html")
+            mailBody = mailBody.Replace("[@UserName]", HttpUtility.HtmlEncode(Session("OTPUserName")))
+            mailBody = mailBody.Replace("[@Hospital]", hdto.HospitalName)
+            mailBody = mailBody.Replace("[@otp]", activationOTP)
+            If (_genFun.SendMail(Session("OTPEMail"), "Mobile Number Verification Code", mailBody, "", "")) Then
                 _portalUsrBll.MarkAsSendActivation(Session("OTPPunCode"))
             End If
             Dim AuthId As String = "YOUR_SMS_AUTH_ID"
@@ -492,8 +492,8 @@ Public Class PP_SignUp
             If dt1.Rows.Count > 0 Then
                 ReqUrl1 = dt1.Rows(0).Item("paramvalue").ToString().Trim() + "?AuthId=" + AuthId + "&Mobileno=" + Server.UrlEncode(txtmobileNo.Value) + "&Message=" + Server.UrlEncode(msg)
             End If
-            Dim Response As String = ""
-            If _genFun.SendRequest(ReqUrl1, "", "GET", Response, Nothing) Then
+            Dim gatewayResponse As String = ""
+            If _genFun.SendRequest(ReqUrl1, "", "GET", gatewayResponse, Nothing) Then
                 txtCode.Value = ""
                 divmsg.InnerText = "OTP Sent Successfully"
                 _genFun.RunScript(Me, "ShowOTPConfirmation();", False)
