@@ -313,17 +313,17 @@ Public Class PP_SignUp
                                         SMSMsg = retparam.Rows(0).Item("SMSTemplate").ToString()
                                         SMSMsg = Replace(SMSMsg, "<OTP>", activationOTP, , , CompareMethod.Binary)
                                         SMSMsg = Replace(SMSMsg, "<otp>", activationOTP, , , CompareMethod.Binary)
-                                        SMSMsg = Replace(SMSMsg, "<HOSPITAL>", Hodto.HospitalName.ToString().Trim(), , , CompareMethod.Binary)
-                                        SMSMsg = Replace(SMSMsg, "<hospital>", Hodto.HospitalName.ToString().Trim(), , , CompareMethod.Binary)
+                                        SMSMsg = Replace(SMSMsg, "<HOSPITAL>", Hodto.HospitalName.Trim(), , , CompareMethod.Binary)
+                                        SMSMsg = Replace(SMSMsg, "<hospital>", Hodto.HospitalName.Trim(), , , CompareMethod.Binary)
                                         SMSMsg = Replace(SMSMsg, "<DATE>", Date.Today.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture), , , CompareMethod.Binary)
                                         SMSMsg = Replace(SMSMsg, "<date>", Date.Today.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture), , , CompareMethod.Binary)
                                         SMSMsg = Replace(SMSMsg, "<TIME>", Date.Now.ToString("dd/MM/yyyy hh:mm:ss tt", CultureInfo.InvariantCulture), , , CompareMethod.Binary)
                                         SMSMsg = Replace(SMSMsg, "<time>", Date.Now.ToString("dd/MM/yyyy hh:mm:ss tt", CultureInfo.InvariantCulture), , , CompareMethod.Binary)
                                     Else
-                                        SMSMsg = "Thank you for registering with " & Hodto.HospitalName.ToString().Trim() & ". In order to activate your Portal User Account Please verify your mobile number. " & activationOTP & " is your verification code to verify your mobile number on patient portal"
+                                        SMSMsg = "Thank you for registering with " & Hodto.HospitalName.Trim() & ". In order to activate your Portal User Account Please verify your mobile number. " & activationOTP & " is your verification code to verify your mobile number on patient portal"
                                     End If
                                 Else
-                                    SMSMsg = "Thank you for registering with " & Hodto.HospitalName.ToString().Trim() & ". In order to activate your Portal User Account Please verify your mobile number. " & activationOTP & " is your verification code to verify your mobile number on patient portal"
+                                    SMSMsg = "Thank you for registering with " & Hodto.HospitalName.Trim() & ". In order to activate your Portal User Account Please verify your mobile number. " & activationOTP & " is your verification code to verify your mobile number on patient portal"
                                 End If
                                 Dim dt1 As DataTable = (New PortalUserBLL).GetSMSGRL(Session("HoCode"), "")
                                 Dim ReqUrl1 As String = ""
@@ -475,17 +475,17 @@ Public Class PP_SignUp
                     msg = dt.Rows(0).Item("SMSTemplate").ToString()
                     msg = Replace(msg, "<OTP>", activationOTP, , , CompareMethod.Binary)
                     msg = Replace(msg, "<otp>", activationOTP, , , CompareMethod.Binary)
-                    msg = Replace(msg, "<HOSPITAL>", hdto.HospitalName.ToString().Trim(), , , CompareMethod.Binary)
-                    msg = Replace(msg, "<hospital>", hdto.HospitalName.ToString().Trim(), , , CompareMethod.Binary)
+                    msg = Replace(msg, "<HOSPITAL>", hdto.HospitalName.Trim(), , , CompareMethod.Binary)
+                    msg = Replace(msg, "<hospital>", hdto.HospitalName.Trim(), , , CompareMethod.Binary)
                     msg = Replace(msg, "<DATE>", Date.Today.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture), , , CompareMethod.Binary)
                     msg = Replace(msg, "<date>", Date.Today.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture), , , CompareMethod.Binary)
                     msg = Replace(msg, "<TIME>", Date.Now.ToString("dd/MM/yyyy hh:mm:ss tt", CultureInfo.InvariantCulture), , , CompareMethod.Binary)
                     msg = Replace(msg, "<time>", Date.Now.ToString("dd/MM/yyyy hh:mm:ss tt", CultureInfo.InvariantCulture), , , CompareMethod.Binary)
                 Else
-                    msg = "Thank you for registering with " & hdto.HospitalName.ToString().Trim() & ". In order to activate your Portal User Account Please verify your mobile number. " & activationOTP & " is your verification code to verify your mobile number on patient portal"
+                    msg = "Thank you for registering with " & hdto.HospitalName.Trim() & ". In order to activate your Portal User Account Please verify your mobile number. " & activationOTP & " is your verification code to verify your mobile number on patient portal"
                 End If
             Else
-                msg = "Thank you for registering with " & hdto.HospitalName.ToString().Trim() & ". In order to activate your Portal User Account Please verify your mobile number. " & activationOTP & " is your verification code to verify your mobile number on patient portal"
+                msg = "Thank you for registering with " & hdto.HospitalName.Trim() & ". In order to activate your Portal User Account Please verify your mobile number. " & activationOTP & " is your verification code to verify your mobile number on patient portal"
             End If
             Dim dt1 As DataTable = (New PortalUserBLL).GetSMSGRL(Session("HoCode"), "")
             Dim ReqUrl1 As String = ""
